@@ -352,7 +352,7 @@ Partial Public Class FrmLP2546
         If gblnFlgGuidMsg残す = True Then
             gblnFlgGuidMsg残す = False
         Else
-            CntFP.mcntFPstrMsg = Replace(gudtラジオボックス項目Data(2).mstrGbxNm.Trim, ":", "") & "を選択してください。"
+            CntFP.mcntFPstrMsg = Strings.Replace(gudtラジオボックス項目Data(2).mstrGbxNm.Trim, ":", "") & "を選択してください。"
             CntFP.cntsubFP_Disp(5)
         End If
 

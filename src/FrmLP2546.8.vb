@@ -270,7 +270,7 @@ Partial Class FrmLP2546
             Call .mcntHP_Init()
 
             .mcntHP_NAME(0) = gHeaderTitle
-            .mcntHP_NAME(1) = gstrName
+            .mcntHP_NAME(1) = gstrIni名称
             .mcntHP_NAME(2) = gstrVER
             .mcntHP_NAME(3) = "店舗番号:"
             ' The ####0 format prints no leading zeros, and 0 still prints as 0.

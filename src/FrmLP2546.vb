@@ -48,18 +48,18 @@ Partial Public Class FrmLP2546
   Friend WithEvents lblPrinter As System.Windows.Forms.Label
   Friend WithEvents lblPrnTitle As System.Windows.Forms.Label
   Friend WithEvents Label3 As System.Windows.Forms.Label
-  Friend WithEvents txt売上期間F As WelvolorTextBox.WelvolorTextBox
+  Friend WithEvents txt売上期間F As NnsTextBox.NnsTextBox
   Friend WithEvents lbl売上期間 As System.Windows.Forms.Label
   Friend WithEvents lbl品番 As System.Windows.Forms.Label
   Friend WithEvents lbl選択件数_店舗 As System.Windows.Forms.Label
-  Friend WithEvents txt売上期間T As WelvolorTextBox.WelvolorTextBox
+  Friend WithEvents txt売上期間T As NnsTextBox.NnsTextBox
   Friend WithEvents lbl選択件数_季節 As System.Windows.Forms.Label
   Friend WithEvents lbl季節 As System.Windows.Forms.Label
   Friend WithEvents lbl選択件数_メーカー As System.Windows.Forms.Label
   Friend WithEvents lblメーカー As System.Windows.Forms.Label
-  Friend WithEvents txt品番T As WelvolorTextBox.WelvolorTextBox
+  Friend WithEvents txt品番T As NnsTextBox.NnsTextBox
   Friend WithEvents Label1 As System.Windows.Forms.Label
-  Friend WithEvents txt品番F As WelvolorTextBox.WelvolorTextBox
+  Friend WithEvents txt品番F As NnsTextBox.NnsTextBox
   Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
   Friend WithEvents rbn_在庫なし As System.Windows.Forms.RadioButton
   Friend WithEvents rbn_在庫あり As System.Windows.Forms.RadioButton
