@@ -85,10 +85,10 @@ Namespace cntFkeyPanel
             End Select
         End Sub
 
-        ''' <summary>Raises cntFkey_Down for an enabled key; while the Shift row shows, F1 to F12
-        ''' stand for F13 to F24.</summary>
+        ''' <summary>Raises cntFkey_Down for an enabled key; while Shift is held, F1 to F12 stand
+        ''' for F13 to F24.</summary>
         Public Sub cntFkey_Down_Chk(ByVal intKey As Integer)
-            If intKey <= 12 AndAlso mintRow = 2 Then intKey += 12
+            If intKey <= 12 AndAlso (ModifierKeys And Keys.Shift) = Keys.Shift Then intKey += 12
             If intKey < 1 OrElse intKey > 24 Then Exit Sub
             If mcntFPintF_FUNC(intKey) Then RaiseEvent cntFkey_Down(intKey)
         End Sub

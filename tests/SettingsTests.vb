@@ -16,11 +16,9 @@ Public Class SettingsTests
                                           End Sub)
     End Sub
 
-    ''' <summary>Shift+F5 on the main window.</summary>
+    ''' <summary>Shift+F5 (key 17) on the main window.</summary>
     Private Sub subShiftF5()
-        mfrm.CntFP.cntsubFP_Disp(2)
-        mfrm.CntFP.cntFkey_Down_Chk(5)
-        mfrm.CntFP.cntsubFP_Disp(1)
+        mfrm.CntFP.cntFkey_Down_Chk(17)
     End Sub
 
     <Fact>
