@@ -27,6 +27,7 @@ Partial Public Class FrmLP2546
                 ' message.
                 Me.CntFP.cntsubFP_Disp(5)
                 ' Focus returns to the end date so the range can be corrected.
+                gblnFlgGuidMsg残す = True
                 txt売上期間T.Focus()
 
             End With

@@ -38,7 +38,7 @@ Public Class mFrmMCalender
     End Sub
 
     Private Sub subDate_Set()
-        mdtmOutDate = mclMCalender1.SelectionStart
+        mdtmOutDate = mclMCalender1.SelectionEnd
         mblnOutFlag = True
         Close()
     End Sub
