@@ -58,13 +58,13 @@ Public Module TestHelper
         Return obj.GetType().GetMethod(strName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(obj, args)
     End Function
 
-    ''' <summary>Answers the next dialog of type T that opens (a modal one blocks the caller) with
-    ''' subAction, from a timer.</summary>
-    Public Sub subAnswer(Of T As Form)(ByVal subAction As Action(Of T))
+    ''' <summary>Answers the next dialog of type T (that fncIs accepts) that opens (a modal one
+    ''' blocks the caller) with subAction, from a timer.</summary>
+    Public Sub subAnswer(Of T As Form)(ByVal subAction As Action(Of T), Optional ByVal fncIs As Func(Of Form, Boolean) = Nothing)
         Dim tmr As New Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()
                                  For Each frm As Form In Application.OpenForms
-                                     If TypeOf frm Is T AndAlso frm.Visible Then
+                                     If TypeOf frm Is T AndAlso frm.Visible AndAlso (fncIs Is Nothing OrElse fncIs(frm)) Then
                                          tmr.Stop()
                                          subAction(CType(frm, T))
                                          Exit For
@@ -100,5 +100,24 @@ Public Module TestHelper
         Next
         Return lst
     End Function
+
+End Module
+
+Public Module DialogHelper
+
+    ''' <summary>Answers the next save dialog: saves as strFile, or cancels when it is Nothing.</summary>
+    Public Sub subAnswerSave(ByVal strFile As String)
+        subAnswer(Of Form)(Sub(frm)
+                               Dim fld As FieldInfo = frm.GetType().GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic)
+                               Dim dlg As FileDialog = TryCast(fld?.GetValue(frm), FileDialog)
+                               Dim fncField = Function(strName As String) GetType(FileDialog).GetField(strName, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg)
+                               If strFile Is Nothing Then
+                                   CType(fncField("cancelButton"), Button).PerformClick()
+                               Else
+                                   CType(fncField("fileNameComboBox"), ComboBox).Text = strFile
+                                   CType(fncField("openSaveButton"), Button).PerformClick()
+                               End If
+                           End Sub, Function(frm) frm.GetType().Name = "DialogForm")
+    End Sub
 
 End Module
