@@ -11,14 +11,17 @@ Public Class mFrmMCalender
     Public WithEvents mclMCalender1 As New MonthCalendar
     Public mblnOutFlag As Boolean
     Public mdtmOutDate As Date
+    ''' <summary>The day chosen so far, written out under the calendar.</summary>
+    Private ReadOnly mlblDate As New Label With {.Dock = DockStyle.Bottom, .TextAlign = ContentAlignment.MiddleCenter}
 
     Public Sub New()
         mclMCalender1.MaxSelectionCount = 1
         mclMCalender1.Location = New Point(8, 8)
         Controls.Add(mclMCalender1)
-        ClientSize = New Size(mclMCalender1.Width + 16, mclMCalender1.Height + 16)
+        Controls.Add(mlblDate)
+        ClientSize = New Size(mclMCalender1.Width + 16, mclMCalender1.Height + 16 + mlblDate.Height)
         FormBorderStyle = FormBorderStyle.FixedDialog
-        StartPosition = FormStartPosition.CenterParent
+        StartPosition = FormStartPosition.CenterScreen
         MaximizeBox = False
         MinimizeBox = False
         KeyPreview = True
@@ -31,6 +34,10 @@ Public Class mFrmMCalender
             Case Keys.Escape
                 Close()
         End Select
+    End Sub
+
+    Private Sub mclMCalender1_DateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles mclMCalender1.DateChanged, MyBase.Shown
+        mlblDate.Text = Format(mclMCalender1.SelectionEnd, "yyyy/MM/dd")
     End Sub
 
     Private Sub mclMCalender1_DoubleClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles mclMCalender1.MouseDown

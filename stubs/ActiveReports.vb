@@ -397,11 +397,11 @@ Namespace DataDynamics.ActiveReports.Document
         ''' <summary>The page's texts, top to bottom and left to right, one line per row.</summary>
         Public Function FncText() As String
             Dim sb As New Text.StringBuilder
-            Dim sngRow As Single = -1
+            Dim dblRow As Double = -1
             For Each itm As PageItem In Items.Where(Function(i) Not i.IsLine AndAlso i.Text <> "").OrderBy(Function(i) Math.Round(i.Y, 2)).ThenBy(Function(i) i.X)
-                If Math.Round(itm.Y, 2) <> sngRow Then
-                    If sngRow >= 0 Then sb.AppendLine()
-                    sngRow = CSng(Math.Round(itm.Y, 2))
+                If Math.Round(itm.Y, 2) <> dblRow Then
+                    If dblRow >= 0 Then sb.AppendLine()
+                    dblRow = Math.Round(itm.Y, 2)
                 Else
                     sb.Append(" "c)
                 End If

@@ -72,7 +72,7 @@ Namespace Frm集計明細
             Controls.Add(mpgbBar)
             Text = "集計"
             KeyPreview = True
-            StartPosition = FormStartPosition.CenterParent
+            StartPosition = FormStartPosition.CenterScreen
             Size = New Size(320, 120)
             subPara_new()
         End Sub

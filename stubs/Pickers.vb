@@ -28,7 +28,7 @@ Namespace CmnLib
         Public mstr名称 As String = ""
         Public mblnOutFlag As Boolean
 
-        Protected ReadOnly mlstRows As New CheckedListBox With {.Dock = DockStyle.Fill, .CheckOnClick = True}
+        Protected ReadOnly mlstRows As New CheckedListBox With {.Dock = DockStyle.Fill, .CheckOnClick = True, .Font = New Font(FontFamily.GenericSansSerif, 12)}
         Protected ReadOnly mlstCd As New List(Of Integer)
 
         Public Sub New()
@@ -40,7 +40,7 @@ Namespace CmnLib
             Controls.Add(pnl)
             AcceptButton = btnOK
             CancelButton = btnCancel
-            StartPosition = FormStartPosition.CenterParent
+            StartPosition = FormStartPosition.CenterScreen
             Size = New Size(420, 480)
         End Sub
 
@@ -214,7 +214,7 @@ Namespace CmnLib
         Public Sub New()
             Controls.Add(mlstRows)
             KeyPreview = True
-            StartPosition = FormStartPosition.CenterParent
+            StartPosition = FormStartPosition.CenterScreen
             Size = New Size(520, 480)
             AddHandler mlstRows.DoubleClick, Sub() subChoose()
         End Sub
@@ -268,7 +268,7 @@ Namespace CmnLib
             Controls.Add(btnOK)
             AcceptButton = btnOK
             Text = "パスワード"
-            StartPosition = FormStartPosition.CenterParent
+            StartPosition = FormStartPosition.CenterScreen
             Size = New Size(260, 110)
         End Sub
 
