@@ -742,7 +742,6 @@ Partial Public Class FrmLP2546
                         End If
                     End If
                 End If
-
             Case 17
                 Call New FrmLP2546_設定().ShowDialog()
         End Select
