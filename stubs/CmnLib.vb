@@ -211,7 +211,6 @@ Namespace CmnLib
         Public mintKAISYA As Integer
         Public mintMAIN As Integer
         Public mlngSUB As Long
-        Public mstrNM As String
         Public mdecVALUE1 As Decimal
         Public mdecVALUE2 As Decimal
     End Structure
@@ -224,10 +223,9 @@ Namespace CmnLib
         ''' <summary>Reads the row keyed by company, main and sub of mudtSNAME(0); False when none.</summary>
         Public Function fncその他名_get() As Boolean
             With mudtSNAME(0)
-                Dim dtb As DataTable = FncTable("SELECT NM, VALUE1, VALUE2 FROM SNAME WHERE KAISYA = :K AND MAIN = :M AND SUB = :S",
+                Dim dtb As DataTable = FncTable("SELECT VALUE1, VALUE2 FROM SNAME WHERE KAISYA = :K AND MAIN = :M AND SUB = :S",
                                                 New OracleParameter("K", .mintKAISYA), New OracleParameter("M", .mintMAIN), New OracleParameter("S", .mlngSUB))
                 If dtb.Rows.Count = 0 Then Return False
-                .mstrNM = CStr(dtb.Rows(0)("NM"))
                 .mdecVALUE1 = CDec(dtb.Rows(0)("VALUE1"))
                 .mdecVALUE2 = CDec(dtb.Rows(0)("VALUE2"))
             End With

@@ -8,17 +8,8 @@ Imports Mono.Data.Sqlite
 Namespace System.Data.OracleClient
 
     Public Class OracleConnection
-        Implements IDisposable
-
         Friend mcnn As New SqliteConnection
         Public Property ConnectionString As String
-
-        Public Sub New()
-        End Sub
-
-        Public Sub New(ByVal strConnect As String)
-            ConnectionString = strConnect
-        End Sub
 
         Public ReadOnly Property State As ConnectionState
             Get
@@ -33,10 +24,6 @@ Namespace System.Data.OracleClient
 
         Public Sub Close()
             mcnn.Close()
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            mcnn.Dispose()
         End Sub
     End Class
 
@@ -75,10 +62,6 @@ Namespace System.Data.OracleClient
 
         Public Function ExecuteReader() As OracleDataReader
             Return New OracleDataReader(FncCommand().ExecuteReader())
-        End Function
-
-        Public Function ExecuteNonQuery() As Integer
-            Return FncCommand().ExecuteNonQuery()
         End Function
 
         Public Function ExecuteScalar() As Object
