@@ -147,6 +147,8 @@ Namespace DataDynamics.ActiveReports
         Public Event FetchData(ByVal sender As Object, ByVal eArgs As FetchEventArgs)
 
         Friend mblnNewPage As Boolean = True
+        Private msecPageHeader As Section
+        Private msecPageFooter As Section
         Private mpag As Page
         Private msngY As Single
 
@@ -241,20 +243,22 @@ Namespace DataDynamics.ActiveReports
             Next
         End Sub
 
-        Private Iterator Function FncSummaries() As IEnumerable(Of TextBox)
-            For Each sec As Section In Sections
-                For Each txt As TextBox In sec.Controls.OfType(Of TextBox)()
-                    If txt.SummaryType = SummaryType.SubTotal OrElse txt.SummaryType = SummaryType.GrandTotal Then Yield txt
-                Next
-            Next
+        Private Function FncSection(Of T As Section)() As T
+            Return Sections.OfType(Of T)().FirstOrDefault()
         End Function
+
+        ''' <summary>Binds and formats a page header or footer and lays it at sngY.</summary>
+        Private Sub subLay(ByVal sec As Section, ByVal sngY As Single)
+            subBind(sec, Nothing)
+            sec.subFormat()
+            mpag.subAdd(sec, sngY)
+        End Sub
 
         ''' <summary>Raises the section's Format and lays it on the page, starting a new page when it
         ''' does not fit.</summary>
         Private Sub subPlace(ByVal sec As Section, ByVal dicValue As Dictionary(Of String, Object))
             If sec Is Nothing Then Exit Sub
-            Dim secFooter As Section = Sections.Find(Function(s) TypeOf s Is PageFooter)
-            Dim sngBottom As Single = PageHeight - If(secFooter Is Nothing, 0, secFooter.Height) - 0.3!
+            Dim sngBottom As Single = PageHeight - If(msecPageFooter Is Nothing, 0, msecPageFooter.Height) - 0.3!
             If mpag IsNot Nothing AndAlso msngY + sec.Height > sngBottom Then
                 subEndPage()
             End If
@@ -272,22 +276,14 @@ Namespace DataDynamics.ActiveReports
             mpag = New Page With {.Width = PageWidth, .Height = PageHeight}
             Document.Pages.Add(mpag)
             msngY = 0.3!
-            Dim secHeader As Section = Sections.Find(Function(s) TypeOf s Is PageHeader)
-            If secHeader IsNot Nothing Then
-                subBind(secHeader, Nothing)
-                secHeader.subFormat()
-                mpag.subAdd(secHeader, msngY)
-                msngY += secHeader.Height
+            If msecPageHeader IsNot Nothing Then
+                subLay(msecPageHeader, msngY)
+                msngY += msecPageHeader.Height
             End If
         End Sub
 
         Private Sub subEndPage()
-            Dim secFooter As Section = Sections.Find(Function(s) TypeOf s Is PageFooter)
-            If secFooter IsNot Nothing Then
-                subBind(secFooter, Nothing)
-                secFooter.subFormat()
-                mpag.subAdd(secFooter, PageHeight - secFooter.Height - 0.3!)
-            End If
+            If msecPageFooter IsNot Nothing Then subLay(msecPageFooter, PageHeight - msecPageFooter.Height - 0.3!)
             mpag = Nothing
         End Sub
 
@@ -296,6 +292,11 @@ Namespace DataDynamics.ActiveReports
             Document = New Document.Document
             mpag = Nothing
             RaiseEvent DataInitialize(Me, EventArgs.Empty)
+            msecPageHeader = FncSection(Of PageHeader)()
+            msecPageFooter = FncSection(Of PageFooter)()
+            Dim secDetail As Detail = FncSection(Of Detail)()
+            Dim lstSummary As List(Of TextBox) = Sections.SelectMany(Function(sec) sec.Controls.OfType(Of TextBox)()).Where(
+                Function(txt) txt.SummaryType = SummaryType.SubTotal OrElse txt.SummaryType = SummaryType.GrandTotal).ToList()
             Dim lstHeader As List(Of GroupHeader) = Sections.OfType(Of GroupHeader)().ToList()
             Dim lstFooter As List(Of GroupFooter) = Sections.OfType(Of GroupFooter)().Reverse().ToList()
             Dim strKey(lstHeader.Count - 1) As String
@@ -303,7 +304,7 @@ Namespace DataDynamics.ActiveReports
             Dim blnFirst As Boolean = True
 
             subNewPage()
-            subPlace(Sections.Find(Function(s) TypeOf s Is ReportHeader), Nothing)
+            subPlace(FncSection(Of ReportHeader)(), Nothing)
             Do
                 Dim eArgs As New FetchEventArgs
                 RaiseEvent FetchData(Me, eArgs)
@@ -323,19 +324,19 @@ Namespace DataDynamics.ActiveReports
                     Next
                 End If
                 For intI As Integer = intBreak To lstHeader.Count - 1
-                    For Each txt As TextBox In FncSummaries()
+                    For Each txt As TextBox In lstSummary
                         If txt.SummaryType = SummaryType.SubTotal AndAlso txt.SummaryGroup = lstHeader(intI).Name Then txt.mdecSum = 0
                     Next
                     subPlace(lstHeader(intI), Nothing)
                 Next
                 blnFirst = False
 
-                For Each txt As TextBox In FncSummaries()
+                For Each txt As TextBox In lstSummary
                     Dim objValue As Object = FncValue(txt.DataField, Nothing)
                     Dim decValue As Decimal
                     If objValue IsNot Nothing AndAlso Decimal.TryParse(CStr(objValue), decValue) Then txt.mdecSum += decValue
                 Next
-                subPlace(Sections.Find(Function(s) TypeOf s Is Detail), Nothing)
+                subPlace(secDetail, Nothing)
 
                 dicLast = New Dictionary(Of String, Object)
                 For Each fld As Field In Fields
@@ -347,7 +348,7 @@ Namespace DataDynamics.ActiveReports
                     If intI < lstFooter.Count Then subPlace(lstFooter(intI), dicLast)
                 Next
             End If
-            subPlace(Sections.Find(Function(s) TypeOf s Is ReportFooter), dicLast)
+            subPlace(FncSection(Of ReportFooter)(), dicLast)
             subEndPage()
         End Sub
     End Class

@@ -67,6 +67,22 @@ Namespace CmnLib
             End Using
         End Sub
 
+        Protected Sub subAddAll(ByVal udtSET() As udtSEL_SET, ByVal intMax As Integer)
+            For intI As Integer = 0 To intMax - 1
+                subAdd(udtSET(intI).intCd, udtSET(intI).strNM, udtSET(intI).blnSEL)
+            Next
+        End Sub
+
+        Protected Function FncWriteAll(ByRef udtSET() As udtSEL_SET) As Integer
+            ReDim udtSET(mlstCd.Count - 1)
+            For intI As Integer = 0 To mlstCd.Count - 1
+                udtSET(intI).intCd = mlstCd(intI)
+                udtSET(intI).strNM = FncNM(intI)
+                udtSET(intI).blnSEL = mlstRows.GetItemChecked(intI)
+            Next
+            Return mlstCd.Count
+        End Function
+
         Protected Function FncNM(ByVal intI As Integer) As String
             Return CStr(mlstRows.Items(intI)).Substring(8)
         End Function
@@ -168,24 +184,6 @@ Namespace CmnLib
         Protected Overrides Sub subWrite()
             mintSiire_Max = FncWriteAll(mudtSiire_SET)
         End Sub
-    End Class
-
-    Partial Public MustInherit Class FrmSelect
-        Protected Sub subAddAll(ByVal udtSET() As udtSEL_SET, ByVal intMax As Integer)
-            For intI As Integer = 0 To intMax - 1
-                subAdd(udtSET(intI).intCd, udtSET(intI).strNM, udtSET(intI).blnSEL)
-            Next
-        End Sub
-
-        Protected Function FncWriteAll(ByRef udtSET() As udtSEL_SET) As Integer
-            ReDim udtSET(mlstCd.Count - 1)
-            For intI As Integer = 0 To mlstCd.Count - 1
-                udtSET(intI).intCd = mlstCd(intI)
-                udtSET(intI).strNM = FncNM(intI)
-                udtSET(intI).blnSEL = mlstRows.GetItemChecked(intI)
-            Next
-            Return mlstCd.Count
-        End Function
     End Class
 
     ''' <summary>Master search: master 30 lists the company's product numbers (HINBAN) with their

@@ -9,10 +9,6 @@ Public Class ConditionTests
         mfrm.CntFP.cntFkey_Down_Chk(3)
     End Sub
 
-    Private Function FncPanelMsg() As String
-        Return mfrm.CntFP.Controls.OfType(Of Label)().First().Text
-    End Function
-
     <Fact>
     Public Sub MakerPick_SetsCountAndNarrowsData()
         subAnswer(Of CmnLib.FrmSelectメーカー)(Sub(frm)
@@ -78,7 +74,7 @@ Public Class ConditionTests
         mfrm.txt売上期間T.Text = "2026/12/01"
         mfrm.txt品番F.Focus()
         subPump()
-        Assert.Equal("売上期間の開始日が終了日を超えています。", FncPanelMsg())
+        Assert.Equal("売上期間の開始日が終了日を超えています。", FncPanelMsg(mfrm))
     End Sub
 
     <Fact>
@@ -100,10 +96,10 @@ Public Class ConditionTests
         mfrm.txt品番F.Focus()
         mfrm.txt売上期間T.Focus()
         subPump()
-        Assert.Equal("売上期間を設定してください。", FncPanelMsg().Trim)
+        Assert.Equal("売上期間を設定してください。", FncPanelMsg(mfrm).Trim)
         mfrm.txt品番T.Focus()
         subPump()
-        Assert.Equal("品番を設定してください。", FncPanelMsg().Trim)
+        Assert.Equal("品番を設定してください。", FncPanelMsg(mfrm).Trim)
     End Sub
 
 End Class

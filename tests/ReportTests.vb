@@ -84,17 +84,13 @@ Public Class ReportTests
         Assert.Contains("1 / 1", strText)
     End Sub
 
-    Private Function FncPanelMsg() As String
-        Return mfrm.CntFP.Controls.OfType(Of System.Windows.Forms.Label)().First().Text
-    End Function
-
     <Fact>
     Public Sub F7_WritesPdfOrSaysWhyNot()
         Dim strPdf As String = Path.Combine(gstrDir, "F7.PDF")
         File.Delete(strPdf)
         subAnswerSave(strPdf)
         mfrm.CntFP.cntFkey_Down_Chk(7)
-        Assert.Equal("ＰＤＦを書出しました。", FncPanelMsg())
+        Assert.Equal("ＰＤＦを書出しました。", FncPanelMsg(mfrm))
         Dim psi As New ProcessStartInfo("pdftotext", """" & strPdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
         Dim strText As String = Process.Start(psi).StandardOutput.ReadToEnd()
         Assert.Contains("シャツ", strText)
@@ -102,11 +98,11 @@ Public Class ReportTests
 
         subAnswerSave("/proc/F7.PDF")
         mfrm.CntFP.cntFkey_Down_Chk(7)
-        Assert.Equal("ファイルを作成できませんでした。", FncPanelMsg())
+        Assert.Equal("ファイルを作成できませんでした。", FncPanelMsg(mfrm))
 
         subAnswerSave(Nothing)
         mfrm.CntFP.cntFkey_Down_Chk(7)
-        Assert.Equal("ＰＤＦ書出しを中止しました。", FncPanelMsg())
+        Assert.Equal("ＰＤＦ書出しを中止しました。", FncPanelMsg(mfrm))
     End Sub
 
 End Class

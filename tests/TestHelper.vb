@@ -92,7 +92,12 @@ Public Module TestHelper
         Return Function() strText
     End Function
 
-    ''' <summary>The text a panel shows in its first label (the message line of the key panel).</summary>
+    ''' <summary>The message line of the main window's key panel.</summary>
+    Public Function FncPanelMsg(ByVal frm As LP2546.FrmLP2546) As String
+        Return frm.CntFP.Controls.OfType(Of Label)().First().Text
+    End Function
+
+    ''' <summary>The texts of a panel's controls, in order.</summary>
     Public Function FncLabels(ByVal ctl As Control) As List(Of String)
         Dim lst As New List(Of String)
         For Each c As Control In ctl.Controls
