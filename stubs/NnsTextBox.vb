@@ -77,7 +77,7 @@ Namespace NnsTextBox
         ''' <summary>Eight digits (slashes aside) inside the min-max range that make a real date, or
         ''' 0 where the range allows it.</summary>
         Private Function FncDateChk() As Boolean
-            Dim strNum As String = Replace(Text, "/", "")
+            Dim strNum As String = Text.Replace("/", "")
             Dim lngValue As Long
             If strNum.Length <> 8 OrElse Not Long.TryParse(strNum, lngValue) Then Return False
             If lngValue < NnsMinValue OrElse lngValue > NnsMaxValue Then Return False
