@@ -106,7 +106,7 @@ Partial Public Class FrmLP2546
             I_col(3) = I_intSizeNo
             I_dtrOutTbl = gdtbMain.Rows.Find(I_col)
             ' Only the first source row for each maker, item, colour and size creates the output
-            ' row. Later rows with the same key change nothing.
+            ' row. Later rows with the same key add only their store 800 stock.
             If I_dtrOutTbl Is Nothing Then
                 I_dtrOutTbl = gdtbMain.NewRow()
                 I_dtrOutTbl("MAKER") = I_intMaker
@@ -116,13 +116,13 @@ Partial Public Class FrmLP2546
                 I_dtrOutTbl("CNAME") = Trim(I_dtrTbl("CNAME"))
                 I_dtrOutTbl("SNAME") = Trim(I_dtrTbl("SNAME"))
                 I_dtrOutTbl("SORTNO") = CInt(I_dtrTbl("SORTNO"))
-                If CInt(I_dtrTbl("TENPO")) = 800 Then
-                    ' On a new row BZAIKO is read before anything is written to it, so the column
-                    ' needs a numeric default. Only the first source row for a key reaches this
-                    ' point, so store 800 stock on later rows for the same key is never added.
-                    I_dtrOutTbl("BZAIKO") = CDec(I_dtrOutTbl("BZAIKO")) + CDec(I_dtrTbl("ZKOSU"))
-                End If
                 gdtbMain.Rows.Add(I_dtrOutTbl)
+            End If
+            If CInt(I_dtrTbl("TENPO")) = 800 Then
+                ' On a new row BZAIKO is read before anything is written to it, so the column
+                ' needs a numeric default. Every source row for a key reaches this point, so
+                ' store 800 stock is added whichever store's row made the output row.
+                I_dtrOutTbl("BZAIKO") = CDec(I_dtrOutTbl("BZAIKO")) + CDec(I_dtrTbl("ZKOSU"))
             End If
 
         Next
@@ -276,35 +276,35 @@ Partial Public Class FrmLP2546
                 intPosition = FncTenpo_Position(intTenpo)
                 ' Positions 1 to 13 each have their own column. Position 0 (store not in
                 ' gdtbTenpo) and 14 (NO of 14 or more) have none, yet still count toward URI99 and
-                ' URIAGE. The store column is overwritten, not added, so two rows for one store
-                ' and key leave only the last quantity there while URI99 holds both.
+                ' URIAGE. The store column is added to, so two rows for one store and key sum
+                ' there as they do in URI99.
                 Select Case intPosition
                     Case 1
-                        I_dtrOutTbl("URI01") = curURI
+                        I_dtrOutTbl("URI01") = CDec(I_dtrOutTbl("URI01")) + curURI
                     Case 2
-                        I_dtrOutTbl("URI02") = curURI
+                        I_dtrOutTbl("URI02") = CDec(I_dtrOutTbl("URI02")) + curURI
                     Case 3
-                        I_dtrOutTbl("URI03") = curURI
+                        I_dtrOutTbl("URI03") = CDec(I_dtrOutTbl("URI03")) + curURI
                     Case 4
-                        I_dtrOutTbl("URI04") = curURI
+                        I_dtrOutTbl("URI04") = CDec(I_dtrOutTbl("URI04")) + curURI
                     Case 5
-                        I_dtrOutTbl("URI05") = curURI
+                        I_dtrOutTbl("URI05") = CDec(I_dtrOutTbl("URI05")) + curURI
                     Case 6
-                        I_dtrOutTbl("URI06") = curURI
+                        I_dtrOutTbl("URI06") = CDec(I_dtrOutTbl("URI06")) + curURI
                     Case 7
-                        I_dtrOutTbl("URI07") = curURI
+                        I_dtrOutTbl("URI07") = CDec(I_dtrOutTbl("URI07")) + curURI
                     Case 8
-                        I_dtrOutTbl("URI08") = curURI
+                        I_dtrOutTbl("URI08") = CDec(I_dtrOutTbl("URI08")) + curURI
                     Case 9
-                        I_dtrOutTbl("URI09") = curURI
+                        I_dtrOutTbl("URI09") = CDec(I_dtrOutTbl("URI09")) + curURI
                     Case 10
-                        I_dtrOutTbl("URI10") = curURI
+                        I_dtrOutTbl("URI10") = CDec(I_dtrOutTbl("URI10")) + curURI
                     Case 11
-                        I_dtrOutTbl("URI11") = curURI
+                        I_dtrOutTbl("URI11") = CDec(I_dtrOutTbl("URI11")) + curURI
                     Case 12
-                        I_dtrOutTbl("URI12") = curURI
+                        I_dtrOutTbl("URI12") = CDec(I_dtrOutTbl("URI12")) + curURI
                     Case 13
-                        I_dtrOutTbl("URI13") = curURI
+                        I_dtrOutTbl("URI13") = CDec(I_dtrOutTbl("URI13")) + curURI
                 End Select
 
                 ' URI99 totals quantities and URIAGE totals amounts from URIALL_URKEI. Both read
@@ -434,31 +434,31 @@ Partial Public Class FrmLP2546
                 intPosition = FncTenpo_Position(intTenpo)
                 Select Case intPosition
                     Case 1
-                        I_dtrOutTbl("ZAI01") = curZAI
+                        I_dtrOutTbl("ZAI01") = CDec(I_dtrOutTbl("ZAI01")) + curZAI
                     Case 2
-                        I_dtrOutTbl("ZAI02") = curZAI
+                        I_dtrOutTbl("ZAI02") = CDec(I_dtrOutTbl("ZAI02")) + curZAI
                     Case 3
-                        I_dtrOutTbl("ZAI03") = curZAI
+                        I_dtrOutTbl("ZAI03") = CDec(I_dtrOutTbl("ZAI03")) + curZAI
                     Case 4
-                        I_dtrOutTbl("ZAI04") = curZAI
+                        I_dtrOutTbl("ZAI04") = CDec(I_dtrOutTbl("ZAI04")) + curZAI
                     Case 5
-                        I_dtrOutTbl("ZAI05") = curZAI
+                        I_dtrOutTbl("ZAI05") = CDec(I_dtrOutTbl("ZAI05")) + curZAI
                     Case 6
-                        I_dtrOutTbl("ZAI06") = curZAI
+                        I_dtrOutTbl("ZAI06") = CDec(I_dtrOutTbl("ZAI06")) + curZAI
                     Case 7
-                        I_dtrOutTbl("ZAI07") = curZAI
+                        I_dtrOutTbl("ZAI07") = CDec(I_dtrOutTbl("ZAI07")) + curZAI
                     Case 8
-                        I_dtrOutTbl("ZAI08") = curZAI
+                        I_dtrOutTbl("ZAI08") = CDec(I_dtrOutTbl("ZAI08")) + curZAI
                     Case 9
-                        I_dtrOutTbl("ZAI09") = curZAI
+                        I_dtrOutTbl("ZAI09") = CDec(I_dtrOutTbl("ZAI09")) + curZAI
                     Case 10
-                        I_dtrOutTbl("ZAI10") = curZAI
+                        I_dtrOutTbl("ZAI10") = CDec(I_dtrOutTbl("ZAI10")) + curZAI
                     Case 11
-                        I_dtrOutTbl("ZAI11") = curZAI
+                        I_dtrOutTbl("ZAI11") = CDec(I_dtrOutTbl("ZAI11")) + curZAI
                     Case 12
-                        I_dtrOutTbl("ZAI12") = curZAI
+                        I_dtrOutTbl("ZAI12") = CDec(I_dtrOutTbl("ZAI12")) + curZAI
                     Case 13
-                        I_dtrOutTbl("ZAI13") = curZAI
+                        I_dtrOutTbl("ZAI13") = CDec(I_dtrOutTbl("ZAI13")) + curZAI
                 End Select
 
                 ' ZAI99 and ZAIKO receive the same sum, and both read the current cell first, so
@@ -718,6 +718,7 @@ Partial Public Class FrmLP2546
                         ' for F7.
                         gintPrintType = 1
                         objPrint.ShowDialog()
+                        objPrint.Dispose()
                         objPrint = Nothing
                     End If
                 End If
@@ -727,6 +728,7 @@ Partial Public Class FrmLP2546
                     If Fncデーター取得処理() = True Then
                         gintPrintType = 2
                         objPrint.ShowDialog()
+                        objPrint.Dispose()
                         objPrint = Nothing
                     End If
                 End If
@@ -738,6 +740,7 @@ Partial Public Class FrmLP2546
                         If FncPDFFile_Out() = 0 Then
                             gintPrintType = 3
                             objPrint.ShowDialog()
+                            objPrint.Dispose()
                             objPrint = Nothing
                         End If
                     End If
@@ -745,6 +748,8 @@ Partial Public Class FrmLP2546
             Case 17
                 Call New FrmLP2546_設定().ShowDialog()
         End Select
+        ' A key that showed no report leaves the unshown form to dispose here.
+        If objPrint IsNot Nothing Then objPrint.Dispose()
 
     End Sub
 #End Region

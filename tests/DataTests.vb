@@ -26,6 +26,8 @@ Public Class DataTests
         Assert.Equal({4D, 4D, 3D, 2D, 2D, 1D, 9D, 7D}, {drM("ZAI01"), drM("URI01"), drM("ZAI02"), drM("URI02"), drM("ZAI03"), drM("URI03"), drM("ZAI99"), drM("URI99")})
         Assert.Equal({12D, 18D, -2, 7D}, {drM("HATYU"), drM("SIIRE"), drM("HENPIN"), drM("ALLUKOSU")})
         Assert.Equal(1, LP2546.gdtbMain.Rows.Find(New Object() {10, "P1", 1, 2})("FURI"))
+        ' store 800's stock, though its row comes after the other stores'
+        Assert.Equal(2, drM("BZAIKO"))
 
         ' per product: this week (all rows) and the week before (the D30 rows only); store 800's
         ' receipts count less its stock
@@ -45,6 +47,22 @@ Public Class DataTests
         Assert.Equal("本店", drH("HTENPO"))
         Assert.Equal({3000, 2500}, {drH("UKIN1"), drH("UKIN2")})
         Assert.False(CBool(drH("FLAG3")))
+    End Sub
+
+    <Fact>
+    Public Sub データー取得_TwoJansOfOneKeyAddUpInTheStoreColumns()
+        ' JAN 103 is P1 black S too: 6 in and 1 sold at 本店 30 days ago, 5 in stock
+        subNewDB("INSERT INTO SYOHN (KAISYA, TENPO, CD, MAKER, HINBAN, COLONO, SIZENO, KISETU, SIIRE, DKIN, UKIN, TEIKA, ZKOSU) VALUES (1, 100, 103, 10, 'P1', 1, 1, 1, 501, 1000, 3000, 3000, 5);" &
+                 "INSERT INTO SITZM SELECT KAISYA, TENPO, 103, MAKER, HINBAN, KISETU, SIIRE, S_DATE, KUBN, 6, DKIN, 6 * DKIN, 0 FROM SITZM WHERE TENPO = 100 AND JAN = 101 AND KUBN = 1;" &
+                 "INSERT INTO URTZM SELECT KAISYA, TENPO, 103, MAKER, HINBAN, KISETU, SIIRE, S_DATE, KUBN, MKUBN, 1, URKIN, URKIN, 0 FROM URTZM WHERE TENPO = 100 AND JAN = 101 AND MKUBN = 0;")
+        Try
+            Assert.True(FncGet(mfrm.rbn_すべて))
+            Dim drM As DataRow = LP2546.gdtbMain.Rows.Find(New Object() {10, "P1", 1, 1})
+            Assert.Equal({9D, 5D, 14D, 8D}, {drM("ZAI01"), drM("URI01"), drM("ZAI99"), drM("URI99")})
+        Finally
+            subNewDB("")
+            mfrm.rbn_在庫あり.Checked = True
+        End Try
     End Sub
 
     <Fact>
