@@ -12,9 +12,9 @@ Partial Public Class FrmLP2546
 
         ' Dates are compared as whole numbers once the slashes are removed, so yyyy/MM/dd becomes
         ' an eight-digit yyyyMMdd value. Numeric order matches calendar order only when both
-        ' fields use that same zero-padded layout. Both fields must hold digits once the slashes
-        ' are gone, or CInt throws.
-        If CInt(Replace(txt売上期間F.Text, "/", "")) > CInt(Replace(txt売上期間T.Text, "/", "")) Then
+        ' fields use that same zero-padded layout. Val reads text that is not a number, such as a
+        ' lone slash, as 0.
+        If Val(Replace(txt売上期間F.Text, "/", "")) > Val(Replace(txt売上期間T.Text, "/", "")) Then
 
             With gobjCommDB
 

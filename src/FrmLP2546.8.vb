@@ -459,15 +459,15 @@ Partial Class FrmLP2546
                     ' Strips the slashes and reformats the number as 0000/00/00, so eight digits
                     ' in yyyymmdd order come back as yyyy/mm/dd for IsDate. If that text is not a
                     ' valid date, the calendar opens on the start-up date.
-                    If IsDate(Format(CInt(Replace(txt売上期間F.Text, "/", "")), "0000/00/00")) Then
-                        .mclMCalender1.SelectionEnd = Format(Format(CInt(Replace(txt売上期間F.Text, "/", "")), "0000/00/00"), "")
+                    If IsDate(Format(Val(Replace(txt売上期間F.Text, "/", "")), "0000/00/00")) Then
+                        .mclMCalender1.SelectionEnd = Format(Format(Val(Replace(txt売上期間F.Text, "/", "")), "0000/00/00"), "")
                     Else
                         .mclMCalender1.SelectionEnd = Format(gintSTART_Date, "0000/00/00")
                     End If
                     .Text = "年月日の選択"
                 Case 6
-                    If IsDate(Format(CInt(Replace(txt売上期間T.Text, "/", "")), "0000/00/00")) Then
-                        .mclMCalender1.SelectionEnd = Format(Format(CInt(Replace(txt売上期間T.Text, "/", "")), "0000/00/00"), "")
+                    If IsDate(Format(Val(Replace(txt売上期間T.Text, "/", "")), "0000/00/00")) Then
+                        .mclMCalender1.SelectionEnd = Format(Format(Val(Replace(txt売上期間T.Text, "/", "")), "0000/00/00"), "")
                     Else
                         .mclMCalender1.SelectionEnd = Format(gintSTART_Date, "0000/00/00")
                     End If
@@ -496,6 +496,7 @@ Partial Class FrmLP2546
 
         End With
 
+        FrmMCalender.Dispose()
         FrmMCalender = Nothing
 
         Me.Refresh()

@@ -39,13 +39,21 @@ Public Class ConditionTests
 
     <Fact>
     Public Sub HomeInDateBox_CalendarFillsTheBox()
-        subAnswer(Of LP2546.mFrmMCalender)(Sub(frm)
-                                                frm.mclMCalender1.SetDate(New Date(2026, 11, 3))
-                                                FncCall(frm, "mFrmMCalender_KeyDown", frm, New KeyEventArgs(Keys.Enter))
-                                            End Sub)
+        ' a box holding a lone slash still opens the calendar
+        Dim subPick = Sub(dtm As Date) subAnswer(Of LP2546.mFrmMCalender)(Sub(frm)
+                                                                             frm.mclMCalender1.SetDate(dtm)
+                                                                             FncCall(frm, "mFrmMCalender_KeyDown", frm, New KeyEventArgs(Keys.Enter))
+                                                                         End Sub)
+        subPick(New Date(2026, 11, 3))
+        mfrm.txt売上期間F.Text = "/"
         FncCall(mfrm, "txt売上期間F_KeyDown", mfrm.txt売上期間F, New KeyEventArgs(Keys.Home))
         Assert.Equal("2026/11/03", mfrm.txt売上期間F.Text)
         Assert.Equal(Format(Now, "yyyy/MM/dd"), mfrm.txt売上期間T.Text)
+
+        subPick(New Date(2026, 11, 20))
+        mfrm.txt売上期間T.Text = "/"
+        FncCall(mfrm, "txt売上期間T_KeyDown", mfrm.txt売上期間T, New KeyEventArgs(Keys.Home))
+        Assert.Equal("2026/11/20", mfrm.txt売上期間T.Text)
     End Sub
 
     <Fact>
@@ -75,6 +83,19 @@ Public Class ConditionTests
         mfrm.txt品番F.Focus()
         subPump()
         Assert.Equal("売上期間の開始日が終了日を超えています。", FncPanelMsg(mfrm))
+
+        ' with the pointer on F3 the boxes are not checked; a lone slash reads as no date
+        mfrm.txt売上期間F.Text = "/"
+        mfrm.txt売上期間T.Text = "/"
+        FncCall(mfrm, "CntFP_cntFkey_Mouse", True, 3)
+        Try
+            mfrm.txt品番F.Focus()
+            subPump()
+        Finally
+            FncCall(mfrm, "CntFP_cntFkey_Mouse", False, 3)
+        End Try
+        Assert.Same(mfrm.txt品番F, mfrm.ActiveControl)
+        Assert.Equal("品番を設定してください。", FncPanelMsg(mfrm).Trim)
     End Sub
 
     <Fact>
