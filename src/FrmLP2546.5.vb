@@ -430,7 +430,8 @@ Partial Public Class FrmLP2546
         dtDate = Now.Date           'システム日付取得
         intWeek = 0
         ' intWeek 0 to 3 steps back 0, 7, 14 and 21 days from today. Each step fills the
-        ' week-start date for one column and that week's figures.
+        ' week-start date for one column and that week's figures; a cancelled or failed step ends
+        ' the loop.
         Do
             '1週目開始日付設定
             strDate = Format(dtDate.AddDays(-intWeek * 7), "yyyyMMdd")
@@ -481,7 +482,7 @@ Partial Public Class FrmLP2546
 
             intWeek = intWeek + 1
 
-        Loop Until intWeek > 3      '前半は4週間表示のため
+        Loop Until intWeek > 3 OrElse Rtn = False      '前半は4週間表示のため
 
         Return Rtn
     End Function
