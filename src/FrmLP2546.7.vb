@@ -183,10 +183,10 @@ Partial Public Class FrmLP2546
 
         strSHINBANF = Trim(Me.txt品番F.Text)
         strSHINBANT = Trim(Me.txt品番T.Text)
-        ' With its slashes removed, the entry must be all digits, since CInt throws on anything
-        ' else. The result is then widened into a Long.
-        lngStartYMD = CInt(Replace(Me.txt売上期間F.Text, "/", ""))
-        lngEndYMD = CInt(Replace(Me.txt売上期間T.Text, "/", ""))
+        ' With its slashes removed, Val reads the entry as a number, and text that is not a
+        ' number, such as a lone slash, as 0.
+        lngStartYMD = Val(Replace(Me.txt売上期間F.Text, "/", ""))
+        lngEndYMD = Val(Replace(Me.txt売上期間T.Text, "/", ""))
 
         With gFrm集計明細
             .subPara_new()
@@ -329,8 +329,8 @@ Partial Public Class FrmLP2546
 
         strSHINBANF = Trim(Me.txt品番F.Text)
         strSHINBANT = Trim(Me.txt品番T.Text)
-        lngStartYMD = CInt(Replace(Me.txt売上期間F.Text, "/", ""))
-        lngEndYMD = CInt(Replace(Me.txt売上期間T.Text, "/", ""))
+        lngStartYMD = Val(Replace(Me.txt売上期間F.Text, "/", ""))
+        lngEndYMD = Val(Replace(Me.txt売上期間T.Text, "/", ""))
 
         With gFrm集計明細
             .subPara_new()

@@ -226,15 +226,15 @@ Partial Public Class FrmLP2546
 
     ''' <summary>
     ''' Builds the sales period condition on A.S_DATE as yyyyMMdd numbers. Removing the slashes from
-    ''' yyyy/MM/dd text leaves the 8-digit form. Both boxes must hold digits once the slashes are
-    ''' gone, or CLng raises an error.
+    ''' yyyy/MM/dd text leaves the 8-digit form. Val reads text that is not a number, such as a
+    ''' lone slash, as 0.
     ''' </summary>
     Private Sub subWhere日付()
         Dim lngTaishouBi_From As Long
         Dim lngTaishouBi_TO As Long
 
-        lngTaishouBi_From = CLng(Replace(txt売上期間F.Text, "/", ""))
-        lngTaishouBi_TO = CLng(Replace(txt売上期間T.Text, "/", ""))
+        lngTaishouBi_From = Val(Replace(txt売上期間F.Text, "/", ""))
+        lngTaishouBi_TO = Val(Replace(txt売上期間T.Text, "/", ""))
 
         gstrWhereDate = ""
         ' From 0 and To 99999999 together mean no period filter. Equal ends use "=" instead of

@@ -266,7 +266,7 @@ Public Class RptLP2546_Out
         End If
         '<算式変更(在庫数÷(売上数÷日数))> 2013/11/06
         '［商品化日数の算出(在庫数÷(売上数÷日数[販売期間の日数算出])）]
-        If CInt(Replace(gstrDate_S, "/", "")) = 0 Then  '期間のスタート指定がない場合
+        If Val(Replace(gstrDate_S, "/", "")) = 0 Then  '期間のスタート指定がない場合
             lblSyokaDay.Text = ""
         Else
             ' Stock for the days figure leaves out the "Ｂ品" column, the same as the purchase
@@ -503,7 +503,7 @@ Public Class RptLP2546_Out
         End If
         '<算式変更(在庫数÷(売上数÷日数)> 2013/11/06
         '［商品化日数の算出(在庫数÷(売上数÷日数[販売期間の日数算出])）]
-        If CInt(Replace(gstrDate_S, "/", "")) = 0 Then  '期間のスタート指定がない場合
+        If Val(Replace(gstrDate_S, "/", "")) = 0 Then  '期間のスタート指定がない場合
             glblSyokaDay.Text = ""
         Else
             ' gtxtZAI99 less this footer's "Ｂ品" stock.
@@ -565,7 +565,7 @@ Public Class RptLP2546_Out
         End If
         '<算式変更(在庫数÷(売上数÷日数)> 2013/11/06
         '［商品化日数の算出(在庫数÷(売上数÷日数[販売期間の日数算出])）]
-        If CInt(Replace(gstrDate_S, "/", "")) = 0 Then  '期間のスタート指定がない場合
+        If Val(Replace(gstrDate_S, "/", "")) = 0 Then  '期間のスタート指定がない場合
             rlblsyokaDay.Text = ""
         Else
             ' rtxtZAI99 less the report footer's "Ｂ品" stock.

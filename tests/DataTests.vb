@@ -20,6 +20,8 @@ Public Class DataTests
 
     <Fact>
     Public Sub データー取得_StoreColumnsWeeksRatesDatesAndPrices()
+        ' a lone slash in the start box reads as no start, as 0000/00/00 does
+        mfrm.txt売上期間F.Text = "/"
         Assert.True(FncGet(mfrm.rbn_すべて))
         ' per product, colour and size: stores 本店, 支店, ＦＣ店 in columns 1 to 3
         Dim drM As DataRow = LP2546.gdtbMain.Rows.Find(New Object() {10, "P1", 1, 1})
