@@ -1,6 +1,6 @@
 Imports cntFkeyPanel.cntFkeyPanel
 Imports cntHaedPanel.cntHeadPanel
-Imports ActiveReports
+Imports DataDynamics.ActiveReports
 
 Partial Class FrmLP2546
     Inherits System.Windows.Forms.Form

@@ -1,6 +1,6 @@
 Imports System.Data
-Imports ActiveReports
-Imports ActiveReports.Document
+Imports DataDynamics.ActiveReports
+Imports DataDynamics.ActiveReports.Document
 
 Partial Public Class FrmLP2546
     Inherits System.Windows.Forms.Form
