@@ -36,7 +36,7 @@ Partial Public Class FrmLP2546
         InitializeComponent()
     End Sub
 
-    Private Sub frmMT2540_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub FrmLP2546_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 
         ' These settings are assigned before psb共通終了 runs, so they are already in place when the
         ' common shutdown runs.
@@ -76,7 +76,7 @@ Partial Public Class FrmLP2546
     End Sub
 
 #Region "フォームロード"
-    Private Sub frmMT2540_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmLP2546_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Ver.
         gstrVER = "Ver " & Me.ProductVersion
         'DirectoryのPath
@@ -143,7 +143,7 @@ Partial Public Class FrmLP2546
 
     End Sub
 
-    Private Sub frmMT2540_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub FrmLP2546_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 
         'MessageOld表示
         Call CntHP.mcntHP_Disp()
@@ -212,7 +212,7 @@ Partial Public Class FrmLP2546
         '検索条件初期化
         gudt検索条件 = New gudt検索条件Def
 
-        With Me  'frmMT2540
+        With Me  'FrmLP2546
 
             mblnChk_Cancel = True
 
@@ -268,7 +268,7 @@ Partial Public Class FrmLP2546
 
 #Region "キー制御"
 
-    Private Sub frmMT2540_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub FrmLP2546_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         Select Case e.KeyCode
             Case Keys.ShiftKey
@@ -300,7 +300,7 @@ Partial Public Class FrmLP2546
 
     End Sub
 
-    Private Sub frmMT2540_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
+    Private Sub FrmLP2546_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
 
         If e.KeyCode = Keys.ShiftKey Then
             Call CntFP.cntsubFP_Disp(1)

@@ -16,7 +16,7 @@ Public Class FrmLP2546_設定
     Private Const F中止 As Integer = 3
     Private Const F実行 As Integer = 12
 
-    Private Sub frmMT2540_設定_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub FrmLP2546_設定_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 
         CntHP.mcntHP_Init()      'ヘッダーパネルのクリア
         CntFP.mcntFP_Init()      'ファンクションパネルのクリア
@@ -59,7 +59,7 @@ Public Class FrmLP2546_設定
 
     End Sub
 
-    Private Sub frmMT2540_設定_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub FrmLP2546_設定_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim intKeyNo As Integer
 
         If e.KeyCode >= System.Windows.Forms.Keys.F1 And e.KeyCode <= System.Windows.Forms.Keys.F12 Then

@@ -31,7 +31,7 @@ Public Class RptLP2546_Out
     ''' by name, and the store headings must be set before any Format handler looks for the "Ｂ品"
     ''' column.
     ''' </summary>
-    Private Sub RptMT2201_Out_DataInitialize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DataInitialize
+    Private Sub RptLP2546_Out_DataInitialize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DataInitialize
         Label6.Left = 11.5
         ' SummaryRunning.All keeps this summary running over the whole report instead of
         ' restarting it.
