@@ -190,14 +190,14 @@ Partial Public Class FrmLP2546
 
     ''' <summary>
     ''' Stock rows carry only store and JAN, so each one is mapped through gdtbSyohn to maker,
-    ''' product number and DKIN. gdtbSyohn must already hold these products (sub商品_To_gdtbSuohn adds
+    ''' product number and DKIN. gdtbSyohn must already hold these products (sub商品_To_gdtbSyohn adds
     ''' them), or every row falls back to maker 0.
     ''' </summary>
     Private Sub sub動向在庫_To_gdtbHinban(ByVal intWeek As Integer, ByVal dtbTable As DataTable)
 
         '値格納用
         Dim part1(-1) As Object
-        Dim strMAKER As Integer
+        Dim intMAKER As Integer
         Dim strHINBAN As String
         Dim decDKIN As Decimal
         Dim intTENPO As Integer
@@ -220,17 +220,17 @@ Partial Public Class FrmLP2546
             ' An unknown store/JAN pair gets the key (0, " ") and DKIN 0. It is counted only if
             ' gdtbHinban has a row with that key; otherwise it is skipped below.
             If dr Is Nothing Then
-                strMAKER = 0
+                intMAKER = 0
                 strHINBAN = " "
                 decDKIN = 0
             Else
-                strMAKER = CInt(dr.Item("MAKER"))
+                intMAKER = CInt(dr.Item("MAKER"))
                 strHINBAN = Trim(CStr(dr.Item("HINBAN")))
                 decDKIN = CDec(dr.Item("DKIN"))
             End If
 
 
-            part1(0) = strMAKER
+            part1(0) = intMAKER
             part1(1) = strHINBAN
 
             dr = gdtbHinban.Rows.Find(part1)
@@ -341,7 +341,7 @@ Partial Public Class FrmLP2546
 
         '値格納用
         Dim part1(-1) As Object
-        Dim strMAKER As Integer
+        Dim intMAKER As Integer
         Dim strHINBAN As String
         Dim dkosu As Decimal
 
@@ -350,12 +350,12 @@ Partial Public Class FrmLP2546
         For Ctr As Integer = 0 To dtbTable.Rows.Count - 1
 
             With dtbTable.Rows(Ctr)
-                strMAKER = CInt(.Item("MAKER"))
+                intMAKER = CInt(.Item("MAKER"))
                 strHINBAN = Trim(CStr(.Item("HINBAN")))
                 dkosu = CDec(.Item("KOSU"))
             End With
             '
-            part1(0) = strMAKER
+            part1(0) = intMAKER
             part1(1) = strHINBAN
             '
             Dim dr As DataRow = gdtbHinban.Rows.Find(part1)
@@ -424,7 +424,7 @@ Partial Public Class FrmLP2546
             dtbTable = .gudtOutTable_1
         End With
 
-        sub商品_To_gdtbSuohn(dtbTable)
+        sub商品_To_gdtbSyohn(dtbTable)
 
         Return True
     End Function
@@ -433,10 +433,10 @@ Partial Public Class FrmLP2546
     ''' Adds one gdtbSyohn row for each new (store, JAN) pair. When the pair is already present, the
     ''' existing row is kept and the later values are ignored.
     ''' </summary>
-    Private Sub sub商品_To_gdtbSuohn(ByVal dtbTable As DataTable)
+    Private Sub sub商品_To_gdtbSyohn(ByVal dtbTable As DataTable)
 
         '値格納用
-        Dim strMAKER As Integer
+        Dim intMAKER As Integer
         Dim strHINBAN As String
         Dim decDKIN As Decimal
         Dim intTENPO As Integer
@@ -450,7 +450,7 @@ Partial Public Class FrmLP2546
             With dtbTable.Rows(ctr)
                 intTENPO = CInt(.Item("GTENPO"))
                 long_JAN = CLng(.Item("GSYOHN"))
-                strMAKER = CInt(.Item("TENPOJAN_COUNT"))
+                intMAKER = CInt(.Item("TENPOJAN_COUNT"))
                 strHINBAN = Trim(CStr(.Item("TENPOJAN_HINBAN")))
                 decDKIN = CDec(.Item("TENPOJAN_URKEI"))
             End With
@@ -465,7 +465,7 @@ Partial Public Class FrmLP2546
                 dr = gdtbSyohn.NewRow
                 dr.Item("TENPO") = intTENPO
                 dr.Item("JAN") = long_JAN
-                dr.Item("MAKER") = strMAKER
+                dr.Item("MAKER") = intMAKER
                 dr.Item("HINBAN") = strHINBAN
                 dr.Item("DKIN") = decDKIN
                 gdtbSyohn.Rows.Add(dr)
