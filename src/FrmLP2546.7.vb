@@ -14,8 +14,6 @@ Partial Public Class FrmLP2546
         Dim dtr在庫 As DataRow
         Dim intMaker As Integer
         Dim strHinban As String
-        Dim curUkin As Decimal
-        Dim intUdate As Integer
 
         Dim dtr As DataRow
 
@@ -84,7 +82,6 @@ Partial Public Class FrmLP2546
         Dim intColoNo As Integer
         Dim I_intMaker As Integer
         Dim I_strHinban As String
-        Dim I_intTenpo As Integer
         Dim I_intSizeNo As Integer
         Dim I_dtrOutTbl As DataRow
         Dim I_col() As Object
@@ -247,8 +244,6 @@ Partial Public Class FrmLP2546
         Dim I_Colono As Integer
         Dim I_SizeNo As Integer
         Dim intTenpo As Integer
-
-        Dim I_dtrOUT As DataRow
 
         Dim I_col(3) As Object
 
@@ -686,7 +681,6 @@ Partial Public Class FrmLP2546
 
 #Region " aKey_Down() FuncKeyが押された時の処理 "
     Private Sub CntFP_cntFkey_Down(ByVal e As Integer) Handles CntFP.cntFkey_Down
-        Dim intBtnNo As Integer
         Dim objPrint As mFrmRptPrint
 
         Const conBtn_F1 As Integer = 1
@@ -695,7 +689,6 @@ Partial Public Class FrmLP2546
         Const conBtn_F6 As Integer = 6
         Const conBtn_F7 As Integer = 7
 
-        intBtnNo = 0
         objPrint = New mFrmRptPrint
         '基本情報作成
         Select Case e
@@ -777,12 +770,8 @@ Partial Public Class FrmLP2546
 #Region " Home_Key_Down() マスター検索処理 "
     Private Sub subHome_Key_Down(ByVal intHome As Integer)
         Dim intMaster As Integer
-        Dim strCD As String = ""
-        Dim strNM As String = ""
 
         intMaster = 30
-        strCD = ""
-        strNM = ""
 
         With gFrmMs_Get
             .mblnInCond1_Flag = False

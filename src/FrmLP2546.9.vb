@@ -553,7 +553,6 @@ Partial Public Class FrmLP2546
         '   機能説明   : PDFファイルを書き込みます
         '   備考       : 
         ' ********************************************************************************
-        Dim strFILE_NAME As String
         Dim i As Integer
         ' Full-width and half-width spaces are removed from the header title so the dialog title
         ' and the default file name contain no spaces.
@@ -566,7 +565,6 @@ Partial Public Class FrmLP2546
         'ＰＤＦ書き込み処理
         gobjCommDB.pfcCSV_Write_Main()
 
-        strFILE_NAME = gobjCommDB.mstrCSV_Write_File_Name
         i = gobjCommDB.mintCSV_Write_Status
 
         ' Every status, including unknown values, shows a message and then refreshes the function
