@@ -1569,16 +1569,16 @@ Public Class RptLP2546_Out
 
         txtURI01.Visible = False : txtURI02.Visible = False : txtURI03.Visible = False : txtURI04.Visible = False : txtURI05.Visible = False
         txtURI06.Visible = False : txtURI07.Visible = False : txtURI08.Visible = False : txtURI09.Visible = False : txtURI10.Visible = False
-        txtURI11.Visible = False : txtURI12.Visible = False : txtURI12.Visible = False : txtURI13.Visible = False
+        txtURI11.Visible = False : txtURI12.Visible = False : txtURI13.Visible = False
         TxtZAI01.Visible = False : TxtZAI02.Visible = False : TxtZAI03.Visible = False : TxtZAI04.Visible = False : TxtZAI05.Visible = False
         TxtZAI06.Visible = False : TxtZAI07.Visible = False : TxtZAI08.Visible = False : TxtZAI09.Visible = False : TxtZAI10.Visible = False
-        TxtZAI11.Visible = False : TxtZAI12.Visible = False : TxtZAI12.Visible = False : TxtZAI13.Visible = False
+        TxtZAI11.Visible = False : TxtZAI12.Visible = False : TxtZAI13.Visible = False
         gtxtURI01.Visible = False : gtxtURI02.Visible = False : gtxtURI03.Visible = False : gtxtURI04.Visible = False : gtxtURI05.Visible = False
         gtxtURI06.Visible = False : gtxtURI07.Visible = False : gtxtURI08.Visible = False : gtxtURI09.Visible = False : gtxtURI10.Visible = False
-        gtxtURI11.Visible = False : gtxtURI12.Visible = False : gtxtURI12.Visible = False : gtxtURI13.Visible = False
+        gtxtURI11.Visible = False : gtxtURI12.Visible = False : gtxtURI13.Visible = False
         gTxtZAI01.Visible = False : gTxtZAI02.Visible = False : gTxtZAI03.Visible = False : gTxtZAI04.Visible = False : gTxtZAI05.Visible = False
         gTxtZAI06.Visible = False : gTxtZAI07.Visible = False : gTxtZAI08.Visible = False : gTxtZAI09.Visible = False : gTxtZAI10.Visible = False
-        gTxtZAI11.Visible = False : gTxtZAI12.Visible = False : gTxtZAI12.Visible = False : gTxtZAI13.Visible = False
+        gTxtZAI11.Visible = False : gTxtZAI12.Visible = False : gTxtZAI13.Visible = False
 
         ' With an empty gdtbTenpo the loop does nothing and every store column stays hidden and
         ' blank.
